@@ -441,7 +441,6 @@ Public Class Map
                         Dim strSID As String = " SID = {0}"
                         Dim strTSID As String = " TSID = {0}"
                         Dim strTuningSpace As String = " TUNINGSPACE = {0}"
-                        Dim strNameLike As String = " NAME like '%{0}%'"
                         Dim strChannelLike As String = " ChannelName LIKE '%{0}%'"
                         Dim strDeviceType As String = " BANDWIDTH = {0}"
 
@@ -495,14 +494,6 @@ Public Class Map
                                 strQuery += strAnd & String.Format(strChannelLike, .ChannelName.Replace("'", "''"))
                             Else
                                 strQuery = String.Format(strChannelLike, .ChannelName.Replace("'", "''"))
-                            End If
-                        End If
-
-                        If .ChannelName <> "" Then
-                            If strQuery.Length > 0 Then
-                                strQuery += strAnd & String.Format(strNameLike, .ChannelName.Replace("'", "''"))
-                            Else
-                                strQuery = String.Format(strNameLike, .ChannelName.Replace("'", "''"))
                             End If
                         End If
 
