@@ -1,5 +1,25 @@
 Public Class ctlValriNo
 
+    ' Values of the alignment properties: 0 left or top, 1 centre or middle, 2 right or bottom.
+    Public Enum CtlImageHorizontalAlignment
+        ImageAlignRight = 2
+    End Enum
+    Public Enum CtlImageVerticalAlignment
+        ImageAlignCentre = 1
+    End Enum
+    Public Enum CtlMainTextHorizontalAlignment
+        TextAlignLeft = 0
+    End Enum
+    Public Enum CtlMainTextVerticalAlignment
+        MainTextAlignTopAlign = 0
+    End Enum
+    Public Enum CtlSecondaryTextHorizontalAlignement
+        SecondaryTextAlignLeft = 0
+    End Enum
+    Public Enum CtlSecondaryTextVerticalAlignment
+        SecondaryTextAlignBottom = 2
+    End Enum
+
     'General Settings
     Private _TextRenderStyle As System.Drawing.Text.TextRenderingHint
 
