@@ -100,6 +100,27 @@ namespace BrainchildLib
     public delegate void _DBrainchildEvents_MouseUpEventHandler(short Button, short Shift, [ComAliasName("stdole.OLE_XPOS_PIXELS")] int x, [ComAliasName("stdole.OLE_YPOS_PIXELS")] int y);
 
     /// <summary>
+    /// The control's events as .NET events. On a COM object the runtime hands each add and remove
+    /// to the provider named here, which advises a sink on the connection point of the source
+    /// interface.
+    /// </summary>
+    [ComEventInterface(typeof(_DBrainchildEvents), typeof(_DBrainchildEvents_EventProvider))]
+    [TypeLibType(TypeLibTypeFlags.FHidden)]
+    [ComVisible(false)]
+    public interface _DBrainchildEvents_Event
+    {
+        event _DBrainchildEvents_OnCaretPositionEventHandler OnCaretPosition;
+        event _DBrainchildEvents_OnStatusUpdateEventHandler OnStatusUpdate;
+        event _DBrainchildEvents_OnFilenameChangedEventHandler OnFilenameChanged;
+        event _DBrainchildEvents_MouseMoveEventHandler MouseMove;
+        event _DBrainchildEvents_KeyDownEventHandler KeyDown;
+        event _DBrainchildEvents_KeyUpEventHandler KeyUp;
+        event _DBrainchildEvents_KeyPressEventHandler KeyPress;
+        event _DBrainchildEvents_MouseDownEventHandler MouseDown;
+        event _DBrainchildEvents_MouseUpEventHandler MouseUp;
+    }
+
+    /// <summary>
     /// Method dispinterface of the control. DispIds 28 to 41 are not declared, so the numbering
     /// jumps from 27 to 42. Do not renumber members to close the gap.
     /// </summary>
@@ -360,5 +381,14 @@ namespace BrainchildLib
         [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
         [DispId(46)]
         public virtual extern void PageSetupDialog();
+        public virtual extern event _DBrainchildEvents_OnCaretPositionEventHandler OnCaretPosition;
+        public virtual extern event _DBrainchildEvents_OnStatusUpdateEventHandler OnStatusUpdate;
+        public virtual extern event _DBrainchildEvents_OnFilenameChangedEventHandler OnFilenameChanged;
+        public virtual extern event _DBrainchildEvents_MouseMoveEventHandler MouseMove;
+        public virtual extern event _DBrainchildEvents_KeyDownEventHandler KeyDown;
+        public virtual extern event _DBrainchildEvents_KeyUpEventHandler KeyUp;
+        public virtual extern event _DBrainchildEvents_KeyPressEventHandler KeyPress;
+        public virtual extern event _DBrainchildEvents_MouseDownEventHandler MouseDown;
+        public virtual extern event _DBrainchildEvents_MouseUpEventHandler MouseUp;
     }
 }

@@ -624,6 +624,19 @@ namespace BrainchildLib {
         }
 
         /// <summary>
+        /// The interface's events, each handed to the add_ and remove_ method of its name.
+        /// </summary>
+        event _DBrainchildEvents_OnCaretPositionEventHandler _DBrainchildEvents_Event.OnCaretPosition { add { add_OnCaretPosition(value); } remove { remove_OnCaretPosition(value); } }
+        event _DBrainchildEvents_OnStatusUpdateEventHandler _DBrainchildEvents_Event.OnStatusUpdate { add { add_OnStatusUpdate(value); } remove { remove_OnStatusUpdate(value); } }
+        event _DBrainchildEvents_OnFilenameChangedEventHandler _DBrainchildEvents_Event.OnFilenameChanged { add { add_OnFilenameChanged(value); } remove { remove_OnFilenameChanged(value); } }
+        event _DBrainchildEvents_MouseMoveEventHandler _DBrainchildEvents_Event.MouseMove { add { add_MouseMove(value); } remove { remove_MouseMove(value); } }
+        event _DBrainchildEvents_KeyDownEventHandler _DBrainchildEvents_Event.KeyDown { add { add_KeyDown(value); } remove { remove_KeyDown(value); } }
+        event _DBrainchildEvents_KeyUpEventHandler _DBrainchildEvents_Event.KeyUp { add { add_KeyUp(value); } remove { remove_KeyUp(value); } }
+        event _DBrainchildEvents_KeyPressEventHandler _DBrainchildEvents_Event.KeyPress { add { add_KeyPress(value); } remove { remove_KeyPress(value); } }
+        event _DBrainchildEvents_MouseDownEventHandler _DBrainchildEvents_Event.MouseDown { add { add_MouseDown(value); } remove { remove_MouseDown(value); } }
+        event _DBrainchildEvents_MouseUpEventHandler _DBrainchildEvents_Event.MouseUp { add { add_MouseUp(value); } remove { remove_MouseUp(value); } }
+
+        /// <summary>
         /// The container must implement IConnectionPointContainer. Otherwise the cast throws
         /// InvalidCastException here, before any subscription is made. The connection point itself
         /// is not looked up until the first add.
