@@ -66,7 +66,7 @@ public class AxBrainchildTests
         _DBrainchildEvents_MouseDownEvent down = null;
         object sender = null;
         control.MouseDownEvent += (s, e) => { sender = s; down = e; };
-        control.MouseUpEvent += (s, e) => Assert.True(false, "MouseUp raised for a MouseDown");
+        control.MouseUpEvent += (s, e) => Assert.Fail("MouseUp raised for a MouseDown");
         sink.MouseDown(1, 4, 120, 45);
         Assert.Same(control, sender);
         Assert.Equal(new[] { 1, 4, 120, 45 }, new[] { (int)down.button, down.shift, down.x, down.y });
