@@ -179,11 +179,11 @@ Public Class DalteRix
         ChanProp.textDeviceDriver.Text = channel.DeviceDriver
 
         Select Case channel.DeviceType
-            Case MelleRa.Map.Channel.InputDeviceTypes.Audio
+            Case MelleRa.Map.Channel.InputDeviceTypes.AnalogVideo
                 ChanProp.txtAnalogDevice.Text = channel.FilterOne
                 ChanProp.txtVideoFormat.Text = channel.VideoFormat
 
-            Case MelleRa.Map.Channel.InputDeviceTypes.AnalogueTV
+            Case MelleRa.Map.Channel.InputDeviceTypes.AnalogTV
                 ChanProp.groupAnalogTV.Visible = True
                 ChanProp.txtAnalogDevice.Text = channel.FilterOne
                 ChanProp.txtVideoFormat.Text = channel.VideoFormat
@@ -228,14 +228,14 @@ Public Class DalteRix
         If currentChannel Is Nothing Then Return
 
         Select Case currentChannel.DeviceType
-            Case MelleRa.Map.Channel.InputDeviceTypes.AnalogueTV
-                properties = New MelleRa.Map.Channel(ChanProp.txtFriendlyName.Text, ChanProp.txtAnalogDevice.Text, ChanProp.txtVideoFormat.Text, ChanProp.txtCountryCode.Text, ChanProp.txtChannel.Text, ChanProp.txtInputType.Text, ChanProp.txtXBar.Text, ChanProp.textDeviceDriver.Text)
+            Case MelleRa.Map.Channel.InputDeviceTypes.AnalogTV
+                properties = New MelleRa.Map.Channel(ChanProp.txtFriendlyName.Text, ChanProp.txtAnalogDevice.Text, ChanProp.txtVideoFormat.Text, CInt(ChanProp.txtCountryCode.Text), CInt(ChanProp.txtChannel.Text), ChanProp.txtInputType.Text, ChanProp.txtXBar.Text, ChanProp.textDeviceDriver.Text)
 
-            Case MelleRa.Map.Channel.InputDeviceTypes.Audio
+            Case MelleRa.Map.Channel.InputDeviceTypes.AnalogVideo
                 properties = New MelleRa.Map.Channel(ChanProp.txtFriendlyName.Text, ChanProp.txtAnalogDevice.Text, ChanProp.txtVideoFormat.Text, ChanProp.textDeviceDriver.Text)
 
             Case MelleRa.Map.Channel.InputDeviceTypes.DigitalTV
-                properties = New MelleRa.Map.Channel(ChanProp.txtFriendlyName.Text, ChanProp.txtSourceDevice.Text, ChanProp.txtReceiverDevice.Text, ChanProp.txtBandWidth.Text, ChanProp.txtFrequency.Text, ChanProp.txtONID.Text, ChanProp.txtSID.Text, ChanProp.txtTSID.Text)
+                properties = New MelleRa.Map.Channel(ChanProp.txtFriendlyName.Text, ChanProp.txtSourceDevice.Text, ChanProp.txtReceiverDevice.Text, CInt(ChanProp.txtBandWidth.Text), CInt(ChanProp.txtFrequency.Text), CInt(ChanProp.txtONID.Text), CInt(ChanProp.txtSID.Text), CInt(ChanProp.txtTSID.Text))
 
         End Select
 
@@ -416,7 +416,7 @@ Public Class DalteRix
                 channel = persistedMap.GetChannelInfo(CType(lvPersistedMap.SelectedItems(0).Tag, String))
                 ' Digital channels go to atscDTV. Other slots play on TVCore only if at least one
                 ' filter name is set, so double-clicking an empty slot does nothing.
-                If channel.DeviceType = MelleRa.Map.Channel.InputDeviceTypes.Digital_Audio_Video Then
+                If channel.DeviceType = MelleRa.Map.Channel.InputDeviceTypes.ATSCTV Then
                     FillUI(channel, False)
                     atscDTV.Visible = True
                     TVCore.Visible = False
@@ -447,7 +447,7 @@ Public Class DalteRix
                 channel = rawMap.GetChannelInfo(CType(lvRawMap.SelectedItems(0).Tag, String))
                 ' Unlike the persisted list, every non-digital raw channel goes to TVCore with no
                 ' filter check, and FillUI runs after Play.
-                If channel.DeviceType = MelleRa.Map.Channel.InputDeviceTypes.Digital_Audio_Video Then
+                If channel.DeviceType = MelleRa.Map.Channel.InputDeviceTypes.ATSCTV Then
                     atscDTV.Visible = True
                     TVCore.Visible = False
                     atscDTV.Play(channel)
