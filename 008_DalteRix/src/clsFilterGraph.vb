@@ -372,11 +372,7 @@ Public Class clsFilterGraph
     ''' </summary>
     Public Function Analog_PutRequest(ByVal tuner As IAMTVTuner, ByVal xBar As IAMCrossbar, ByVal countryCode As Integer,
                                       ByVal inputType As TunerInputType, ByVal route As Integer()) As InfoAnalog
-        Dim result As Integer = tuner.put_CountryCode(countryCode)
-        If result >= 0 Then result = tuner.put_InputType(0, inputType)
-        For output As Integer = 0 To route.Length - 1
-            If result >= 0 AndAlso route(output) >= 0 Then result = xBar.Route(output, route(output))
-        Next
+        Dim result As Integer = PutAnalogSettings(tuner, xBar, countryCode, inputType, route)
         Dim info As InfoAnalog = Analog_GetRequest(tuner, xBar)
         info.result = result
         Return info
@@ -387,12 +383,24 @@ Public Class clsFilterGraph
     ''' </summary>
     Public Function Analog_PutRequest(ByVal tuner As IAMTVTuner, ByVal xBar As IAMCrossbar, ByVal countryCode As Integer, ByVal channel As Integer,
                                       ByVal inputType As TunerInputType, ByVal route As Integer()) As InfoAnalog
-        Dim info As InfoAnalog = Analog_PutRequest(tuner, xBar, countryCode, inputType, route)
-        If info.result < 0 Then Return info
-        Dim result As Integer = tuner.put_Channel(channel, AMTunerSubChannel.Default, AMTunerSubChannel.Default)
-        info = Analog_GetRequest(tuner, xBar)
+        Dim result As Integer = PutAnalogSettings(tuner, xBar, countryCode, inputType, route)
+        If result >= 0 Then result = tuner.put_Channel(channel, AMTunerSubChannel.Default, AMTunerSubChannel.Default)
+        Dim info As InfoAnalog = Analog_GetRequest(tuner, xBar)
         info.result = result
         Return info
+    End Function
+
+    ''' <summary>
+    ''' The HRESULT of the first setting that fails, or of the last one set.
+    ''' </summary>
+    Private Function PutAnalogSettings(ByVal tuner As IAMTVTuner, ByVal xBar As IAMCrossbar, ByVal countryCode As Integer,
+                                       ByVal inputType As TunerInputType, ByVal route As Integer()) As Integer
+        Dim result As Integer = tuner.put_CountryCode(countryCode)
+        If result >= 0 Then result = tuner.put_InputType(0, inputType)
+        For output As Integer = 0 To route.Length - 1
+            If result >= 0 AndAlso route(output) >= 0 Then result = xBar.Route(output, route(output))
+        Next
+        Return result
     End Function
 
     ''' <summary>

@@ -30,12 +30,11 @@ namespace DirectShowLib
         public static readonly Guid BDAReceiverComponentsCategory = new Guid("FD0A5AF4-B41D-11d2-9C95-00C04F7971E0");
     }
 
+    /// <summary>
+    /// A GUID as DirectShowLib passes it to RenderStream; clsFilterGraph passes none.
+    /// </summary>
     public class DsGuid
     {
-        private readonly Guid guid;
-        public DsGuid(Guid g) { guid = g; }
-        public static implicit operator DsGuid(Guid g) { return new DsGuid(g); }
-        public override string ToString() { return guid.ToString(); }
     }
 
     public class DsDevice
