@@ -24,13 +24,11 @@ namespace DirectShowLib
 
     public enum AMTunerSubChannel
     {
-        NoTune = -2,
         Default = -1
     }
 
     public enum AMTunerSignalStrength
     {
-        HasNoSignalStrength = -1,
         NoSignal = 0,
         SignalPresent = 1
     }

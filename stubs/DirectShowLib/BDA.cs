@@ -14,7 +14,6 @@ namespace DirectShowLib.BDA
         int get_TuneRequest(out ITuneRequest TuneRequest);
         int put_TuneRequest(ITuneRequest TuneRequest);
         int SeekUp();
-        int SeekDown();
     }
 
     public interface ITuneRequestInfo

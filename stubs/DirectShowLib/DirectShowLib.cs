@@ -99,7 +99,6 @@ namespace DirectShowLib
     public struct FilterInfo
     {
         public string achName;
-        public IFilterGraph pGraph;
     }
 
     public interface IBaseFilter
@@ -179,11 +178,10 @@ namespace DirectShowLib
     internal class Filter : IBaseFilter, TunerLib.IBaseFilter
     {
         internal string name;
-        internal FilterGraph graph;
 
         public int QueryFilterInfo(out FilterInfo pInfo)
         {
-            pInfo = new FilterInfo { achName = name, pGraph = graph };
+            pInfo = new FilterInfo { achName = name };
             return HResult.S_OK;
         }
     }
@@ -201,7 +199,6 @@ namespace DirectShowLib
         {
             if (!(pFilter is Filter filter) || filters.Contains(filter)) return HResult.E_INVALIDARG;
             filter.name = pName;
-            filter.graph = this;
             filters.Add(filter);
             return HResult.S_OK;
         }

@@ -26,7 +26,7 @@ typedef enum {
 #define DRIVER_NAME "Stand-in sound card"
 #define NUM_DRIVERS 1
 
-typedef struct FMOD_SYSTEM { int alive, initialized, driver; } FMOD_SYSTEM;
+typedef struct FMOD_SYSTEM { int alive, initialized; } FMOD_SYSTEM;
 typedef struct FMOD_SOUND { int alive; FMOD_SYSTEM *system; struct FMOD_SOUND *next; } FMOD_SOUND;
 typedef struct FMOD_CHANNEL { int alive, paused; float volume, pan; FMOD_SOUND *sound; struct FMOD_CHANNEL *next; } FMOD_CHANNEL;
 typedef struct { unsigned int Data1; unsigned short Data2, Data3; unsigned char Data4[8]; } FMOD_GUID;
@@ -45,7 +45,6 @@ static float clamp(float v, float lo, float hi) { return v < lo ? lo : v > hi ? 
 
 FMOD_RESULT FMOD_System_Create(FMOD_SYSTEM **system)
 {
-    if (!system) return FMOD_ERR_INVALID_PARAM;
     *system = calloc(1, sizeof(FMOD_SYSTEM));
     (*system)->alive = 1;
     return FMOD_OK;
@@ -54,7 +53,6 @@ FMOD_RESULT FMOD_System_Create(FMOD_SYSTEM **system)
 FMOD_RESULT FMOD_System_GetVersion(FMOD_SYSTEM *system, unsigned int *version)
 {
     if (!system || !system->alive) return FMOD_ERR_INVALID_HANDLE;
-    if (!version) return FMOD_ERR_INVALID_PARAM;
     *version = FMOD_VERSION;
     return FMOD_OK;
 }
@@ -62,7 +60,6 @@ FMOD_RESULT FMOD_System_GetVersion(FMOD_SYSTEM *system, unsigned int *version)
 FMOD_RESULT FMOD_System_GetNumDrivers(FMOD_SYSTEM *system, int *numdrivers)
 {
     if (!system || !system->alive) return FMOD_ERR_INVALID_HANDLE;
-    if (!numdrivers) return FMOD_ERR_INVALID_PARAM;
     *numdrivers = NUM_DRIVERS;
     return FMOD_OK;
 }
@@ -71,11 +68,11 @@ FMOD_RESULT FMOD_System_GetDriverInfo(FMOD_SYSTEM *system, int id, char *name, i
 {
     if (!system || !system->alive) return FMOD_ERR_INVALID_HANDLE;
     if (id < 0 || id >= NUM_DRIVERS) return FMOD_ERR_INVALID_PARAM;
-    if (name && namelen > 0) {
+    if (namelen > 0) {
         strncpy(name, DRIVER_NAME, namelen - 1);
         name[namelen - 1] = 0;
     }
-    if (guid) memset(guid, 0, sizeof *guid);
+    memset(guid, 0, sizeof *guid);
     return FMOD_OK;
 }
 
@@ -84,7 +81,6 @@ FMOD_RESULT FMOD_System_SetDriver(FMOD_SYSTEM *system, int driver)
     if (!system || !system->alive) return FMOD_ERR_INVALID_HANDLE;
     if (system->initialized) return FMOD_ERR_INITIALIZED;
     if (driver < -1 || driver >= NUM_DRIVERS) return FMOD_ERR_INVALID_PARAM;
-    system->driver = driver;
     return FMOD_OK;
 }
 
@@ -132,7 +128,7 @@ FMOD_RESULT FMOD_System_CreateSound(FMOD_SYSTEM *system, const char *name_or_dat
     (void)mode; (void)exinfo;
     if (!system || !system->alive) return FMOD_ERR_INVALID_HANDLE;
     if (!system->initialized) return FMOD_ERR_UNINITIALIZED;
-    if (!name_or_data || !sound) return FMOD_ERR_INVALID_PARAM;
+    if (!name_or_data) return FMOD_ERR_INVALID_PARAM;
 
     FILE *f = fopen(name_or_data, "rb");
     if (!f) return FMOD_ERR_FILE_NOTFOUND;
@@ -164,7 +160,7 @@ FMOD_RESULT FMOD_System_PlaySound(FMOD_SYSTEM *system, int channelid, FMOD_SOUND
     c->sound = sound;
     c->next = channels;
     channels = c;
-    if (channel) *channel = c;
+    *channel = c;
     return FMOD_OK;
 }
 
@@ -195,7 +191,6 @@ FMOD_RESULT FMOD_Channel_SetPaused(FMOD_CHANNEL *channel, int paused)
 FMOD_RESULT FMOD_Channel_GetPaused(FMOD_CHANNEL *channel, int *paused)
 {
     LIVE_CHANNEL(channel);
-    if (!paused) return FMOD_ERR_INVALID_PARAM;
     *paused = channel->paused;
     return FMOD_OK;
 }
@@ -210,7 +205,6 @@ FMOD_RESULT FMOD_Channel_SetVolume(FMOD_CHANNEL *channel, float volume)
 FMOD_RESULT FMOD_Channel_GetVolume(FMOD_CHANNEL *channel, float *volume)
 {
     LIVE_CHANNEL(channel);
-    if (!volume) return FMOD_ERR_INVALID_PARAM;
     *volume = channel->volume;
     return FMOD_OK;
 }
@@ -225,7 +219,6 @@ FMOD_RESULT FMOD_Channel_SetPan(FMOD_CHANNEL *channel, float pan)
 FMOD_RESULT FMOD_Channel_GetPan(FMOD_CHANNEL *channel, float *pan)
 {
     LIVE_CHANNEL(channel);
-    if (!pan) return FMOD_ERR_INVALID_PARAM;
     *pan = channel->pan;
     return FMOD_OK;
 }
