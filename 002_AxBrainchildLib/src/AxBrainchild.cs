@@ -50,47 +50,74 @@ namespace AxBrainchildLib
 
         internal void RaiseOnOnCaretPosition(object sender, _DBrainchildEvents_OnCaretPositionEvent e)
         {
-            OnCaretPosition?.Invoke(sender, e);
+            if (OnCaretPosition != null)
+            {
+                OnCaretPosition(sender, e);
+            }
         }
 
         internal void RaiseOnOnStatusUpdate(object sender, _DBrainchildEvents_OnStatusUpdateEvent e)
         {
-            OnStatusUpdate?.Invoke(sender, e);
+            if (OnStatusUpdate != null)
+            {
+                OnStatusUpdate(sender, e);
+            }
         }
 
         internal void RaiseOnOnFilenameChanged(object sender, _DBrainchildEvents_OnFilenameChangedEvent e)
         {
-            OnFilenameChanged?.Invoke(sender, e);
+            if (OnFilenameChanged != null)
+            {
+                OnFilenameChanged(sender, e);
+            }
         }
 
         internal void RaiseOnMouseMoveEvent(object sender, _DBrainchildEvents_MouseMoveEvent e)
         {
-            MouseMoveEvent?.Invoke(sender, e);
+            if (MouseMoveEvent != null)
+            {
+                MouseMoveEvent(sender, e);
+            }
         }
 
         internal void RaiseOnKeyDownEvent(object sender, _DBrainchildEvents_KeyDownEvent e)
         {
-            KeyDownEvent?.Invoke(sender, e);
+            if (KeyDownEvent != null)
+            {
+                KeyDownEvent(sender, e);
+            }
         }
 
         internal void RaiseOnKeyUpEvent(object sender, _DBrainchildEvents_KeyUpEvent e)
         {
-            KeyUpEvent?.Invoke(sender, e);
+            if (KeyUpEvent != null)
+            {
+                KeyUpEvent(sender, e);
+            }
         }
 
         internal void RaiseOnKeyPressEvent(object sender, _DBrainchildEvents_KeyPressEvent e)
         {
-            KeyPressEvent?.Invoke(sender, e);
+            if (KeyPressEvent != null)
+            {
+                KeyPressEvent(sender, e);
+            }
         }
 
         internal void RaiseOnMouseDownEvent(object sender, _DBrainchildEvents_MouseDownEvent e)
         {
-            MouseDownEvent?.Invoke(sender, e);
+            if (MouseDownEvent != null)
+            {
+                MouseDownEvent(sender, e);
+            }
         }
 
         internal void RaiseOnMouseUpEvent(object sender, _DBrainchildEvents_MouseUpEvent e)
         {
-            MouseUpEvent?.Invoke(sender, e);
+            if (MouseUpEvent != null)
+            {
+                MouseUpEvent(sender, e);
+            }
         }
     }
 

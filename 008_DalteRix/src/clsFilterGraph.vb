@@ -67,12 +67,10 @@ Public Class clsFilterGraph
         End Enum
 
         Public index As Integer
-        Public direction As PinDirection
         Public connector As PhysicalConnectorType
 
-        Public Sub New(ByVal index As Integer, ByVal direction As PinDirection, ByVal connector As PhysicalConnectorType)
+        Public Sub New(ByVal index As Integer, ByVal connector As PhysicalConnectorType)
             Me.index = index
-            Me.direction = direction
             Me.connector = connector
         End Sub
 
@@ -131,7 +129,11 @@ Public Class clsFilterGraph
     End Function
 
     Public Function ListFilterByCategory(ByVal category As Guid) As String()
-        Return DsDevice.GetDevicesOfCat(category).Select(Function(device) device.Name).ToArray()
+        Dim names As New List(Of String)
+        For Each device As DsDevice In DsDevice.GetDevicesOfCat(category)
+            names.Add(device.Name)
+        Next
+        Return names.ToArray()
     End Function
 
     ''' <summary>
@@ -227,7 +229,11 @@ Public Class clsFilterGraph
     End Function
 
     Public Function ListFilterAdded() As String()
-        Return AddedFilters().Select(Function(filter) FilterName(filter)).ToArray()
+        Dim names As New List(Of String)
+        For Each filter As IBaseFilter In AddedFilters()
+            names.Add(FilterName(filter))
+        Next
+        Return names.ToArray()
     End Function
 
     Public Function GetFilter(ByVal name As String) As TunerLib.IBaseFilter
@@ -337,7 +343,7 @@ Public Class clsFilterGraph
     Public Function Analog_CrossBarGetMapping(ByVal xBar As IAMCrossbar, ByVal pinOut As InfoCrossBarPin) As InfoCrossBarPin
         Dim input As Integer
         If xBar.get_IsRoutedTo(pinOut.index, input) < 0 OrElse input < 0 Then
-            Return New InfoCrossBarPin(-1, InfoCrossBarPin.PinDirection.In, Nothing)
+            Return New InfoCrossBarPin(-1, Nothing)
         End If
         Return CrossBarPin(xBar, True, input)
     End Function
@@ -363,7 +369,7 @@ Public Class clsFilterGraph
         Dim related As Integer
         Dim connector As PhysicalConnectorType
         xBar.get_CrossbarPinInfo(isInput, index, related, connector)
-        Return New InfoCrossBarPin(index, If(isInput, InfoCrossBarPin.PinDirection.In, InfoCrossBarPin.PinDirection.Out), connector)
+        Return New InfoCrossBarPin(index, connector)
     End Function
 
     ''' <summary>
