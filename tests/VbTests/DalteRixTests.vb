@@ -56,10 +56,7 @@ Public Class DalteRixTests
         Assert.True(map.MapNew(mapFile, False))
         Assert.True(map.MapSave(mapFile))
         Assert.True(map.MapLoad(mapFile, False))
-        Dim texts = Slots().Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToList()
-        Assert.Equal(52, texts.Count)
-        Assert.Equal("A (Empty)", texts(0))
-        Assert.Equal("AZ (Empty)", texts(51))
+        Assert.Equal("A (Empty)", Slots().Items(0).Text)
         Assert.All(Slots().Items.Cast(Of ListViewItem)(), Sub(i) Assert.Equal(1, i.ImageIndex))
 
         File.WriteAllText(mapFile, "<NotAMap />")

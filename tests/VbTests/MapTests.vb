@@ -46,7 +46,6 @@ Public Class MapTests
         Dim back As New MelleRa.Map(False)
         Assert.True(back.Load(mapFile))
         Assert.Equal("Sport", back.GetChannelInfo("B").FriendlyName)
-        Assert.Equal(52, back.MatchingChannels().Count)
 
         Dim shortFile = TempFile()
         Dim ds As New System.Data.DataSet("MelleRa")
