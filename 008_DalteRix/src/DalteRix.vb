@@ -537,7 +537,7 @@ Public Class DalteRix
         If dialogOpen.ShowDialog() = DialogResult.OK Then
             ' Loading also needs an existing persistedMap, and this path always loads as non-raw.
             If Not persistedMap Is Nothing Then
-                If Not MapLoad(dialogOpen.FileName, False) Then MessageBox.Show(L_UnableToloadMessage & dialogOpen.FileName, L_UnableToloadTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                If Not MapLoad(dialogOpen.FileName, False) Then MessageBox.Show(L_UnableToloadMessage & " " & dialogOpen.FileName, L_UnableToloadTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
         End If
     End Sub
