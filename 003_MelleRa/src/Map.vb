@@ -380,9 +380,9 @@ Public Class Map
                 ' place.
                 dsMap = New DataSet("MelleRa")
                 If _Raw Then
-                    ' With no schema, ReadXml infers the columns from the elements in the
-                    ' file. This is why LoadFromRow converts values and checks that each
-                    ' column exists.
+                    ' The file holds no schema, so the rows are read into the table that
+                    ' CreateTable builds, keyed by ChannelName as before the save.
+                    CreateTable()
                     dsMap.ReadXml(filePath)
                     Return True
                 Else

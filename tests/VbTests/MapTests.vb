@@ -68,15 +68,18 @@ Public Class MapTests
         Assert.Null(raw.GetChannelInfo(first))
         Assert.Equal("", raw.RemoveChannel(first))
 
-        ' Read back without a schema, the table has no primary key, so it is read by pattern.
+        ' Saved without a schema, and read back still keyed by name.
         Dim mapFile = TempFile()
         Assert.True(raw.Save(mapFile))
         Dim back As New MelleRa.Map(True)
         Assert.True(back.Load(mapFile))
         Dim loaded = back.MatchingChannels()
         Assert.Equal(1, loaded.Count)
-        Assert.Equal("Two", loaded(1).FriendlyName)
         Assert.Equal(second, loaded(1).ChannelName)
+        Assert.Equal("Two", back.GetChannelInfo(second).FriendlyName)
+        Dim third = back.AddNew(New MelleRa.Map.Channel("Three", "Capture", "PAL_B", ""))
+        Assert.Equal(second, back.RemoveChannel(second))
+        Assert.Equal("Three", back.GetChannelInfo(third).FriendlyName)
         File.Delete(mapFile)
     End Sub
 
