@@ -46,22 +46,32 @@ public class AudioPlaybackTests
         Assert.Equal(2, next.playSound(second));
         Exception ended = Assert.Throws<Exception>(() => next.GetVolume(1));
         Assert.Contains("ERR_INVALID_HANDLE", ended.Message);
+        // The stopped channel's stale handle does not keep Dispose from releasing the rest.
+        AudioPlaybackInstanceCreator.DisposeInstance();
     }
 
     [Fact]
-    public void MissingFilesAndAnUnchosenCardAreErrors()
+    public void MissingFilesAnUnchosenCardAndFullZonesAreErrors()
     {
         AudioPlayback player = new AudioPlayback();
         Exception early = Assert.Throws<Exception>(() => player.playSound(WaveFile()));
         Assert.Contains("ERR_UNINITIALIZED", early.Message);
 
+        // A card that is not listed fails, and a second choice still takes effect.
+        Exception noCard = Assert.Throws<Exception>(() => player.SetSoundCard(1));
+        Assert.Contains("ERR_INVALID_PARAM", noCard.Message);
         player.SetSoundCard(0);
         string missing = Path.Combine(Path.GetTempPath(), Guid.NewGuid() + ".wav");
         Exception notFound = Assert.Throws<Exception>(() => player.playSound(missing));
         Assert.Equal("Error in audio playback: ERR_FILE_NOTFOUND - File not found.", notFound.Message);
 
         // The failed zone stays free.
-        Assert.Equal(1, player.playSound(WaveFile()));
+        string file = WaveFile();
+        Assert.Equal(1, player.playSound(file));
+        for (int zone = 2; zone <= 50; zone++)
+            Assert.Equal(zone, player.playSound(file));
+        Exception full = Assert.Throws<Exception>(() => player.playSound(file));
+        Assert.StartsWith("Error in audio playback: ", full.Message);
         player.Dispose();
     }
 }

@@ -39,7 +39,10 @@ namespace FMODInterface
                 if (channel[i] != null)
                 {
                     result = channel[i].setPaused(true);
-                    ERRCHECK(result);
+                    // A stopped or finished channel's handle is no longer valid, and it is silent
+                    // already.
+                    if (result != RESULT.ERR_INVALID_HANDLE)
+                        ERRCHECK(result);
                 }
 
             for (int i = 0; i < sound.Length; i++)
@@ -66,6 +69,8 @@ namespace FMODInterface
             for(channelIndex = 1; channelIndex < sound.Length; channelIndex++)
                 if (sound[channelIndex] == null)
                     break;
+            if (channelIndex == sound.Length)
+                throw new Exception("Error in audio playback: all " + (MAX_ZONE_LIMIT - 1) + " zones are in use.");
 
             // Streams from the file instead of loading all of it into memory.
             result = system.createSound(filePath, FMOD.MODE._2D | FMOD.MODE.HARDWARE | FMOD.MODE.CREATESTREAM, ref sound[channelIndex]);
@@ -101,11 +106,9 @@ namespace FMODInterface
 
         public void SetSoundCard(int reference)
         {
-            // Only the first call takes effect. Later calls are ignored, even with a different
-            // driver.
-            timesCalled++;
-
-            if (timesCalled > 1)
+            // Only the first call that succeeds takes effect. Later calls are ignored, even with a
+            // different driver.
+            if (timesCalled > 0)
                 return;
 
             // The driver must be chosen before init opens the output.
@@ -115,6 +118,7 @@ namespace FMODInterface
             // Allows up to 32 channels to play at once.
             result = system.init(32, INITFLAG.NORMAL, IntPtr.Zero);
             ERRCHECK(result);
+            timesCalled++;
 
         }
 
