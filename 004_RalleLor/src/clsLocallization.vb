@@ -65,8 +65,8 @@ Public Class clsLocallization
                     Dim ba As Byte() = DirectCast(getimg, Byte())
                     Dim ms As New System.IO.MemoryStream
                     ms.Write(ba, 0, ba.Length)
+                    ' The bitmap reads from ms for as long as it lives, so ms stays open.
                     Dim bitmp As New Bitmap(ms)
-                    ms.Close()
 
                     Return bitmp
                 End If
@@ -223,7 +223,7 @@ Public Class clsLocallization
     Public Sub LoadTextFromResource(ByVal parent As System.Windows.Forms.MenuStrip)
         Try
             If Not IsNothing(parent) AndAlso parent.Items.Count > 0 Then
-                For Each mnu As System.Windows.Forms.ToolStripMenuItem In parent.Items
+                For Each mnu As System.Windows.Forms.ToolStripMenuItem In parent.Items.OfType(Of System.Windows.Forms.ToolStripMenuItem)()
                     LoadTextFromResource(mnu)
                 Next
             End If
@@ -236,10 +236,10 @@ Public Class clsLocallization
         Try
             If Not IsNothing(parent) Then
                 ' The item text is translated before its submenu, recursing through every level of
-                ' DropDownItems.
+                ' DropDownItems; separators and other strip items are passed over.
                 parent.Text = LoadTextFromResource(parent.Text)
                 If parent.DropDownItems.Count > 0 Then
-                    For Each mnu As System.Windows.Forms.ToolStripMenuItem In parent.DropDownItems
+                    For Each mnu As System.Windows.Forms.ToolStripMenuItem In parent.DropDownItems.OfType(Of System.Windows.Forms.ToolStripMenuItem)()
                         LoadTextFromResource(mnu)
                     Next
                 End If

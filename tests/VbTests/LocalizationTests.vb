@@ -19,7 +19,9 @@ Public Class LocalizationTests
             Dim banner As New ValriNo.ctlValriNo With {.MainText = "RTV_BTN_AVAILABLE_CHANNELS", .SecondaryText = "RTV_LBL_AVAILABLE_CHANNELS_DESCRIPTION"}
             Dim menu As New MenuStrip
             Dim top As New ToolStripMenuItem("R_BTN_DONE")
+            top.DropDownItems.Add(New ToolStripSeparator())
             top.DropDownItems.Add(New ToolStripMenuItem("R_MSG_CLEAR"))
+            menu.Items.Add(New ToolStripSeparator())
             menu.Items.Add(top)
             form.Controls.AddRange(New Control() {label, plain, list, banner, menu})
 
@@ -32,7 +34,7 @@ Public Class LocalizationTests
             Assert.Equal("Available Channels", banner.MainText)
             Assert.Equal("Channels exported from the tuner", banner.SecondaryText)
             Assert.Equal("Done", top.Text)
-            Assert.Equal("Clear", top.DropDownItems(0).Text)
+            Assert.Equal("Clear", top.DropDownItems(1).Text)
             Assert.Empty(errors)
         End Using
     End Sub
