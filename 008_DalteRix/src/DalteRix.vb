@@ -123,11 +123,12 @@ Public Class DalteRix
     End Sub
 
     ''' <summary>
-    ''' Both preview controls are torn down with this control.
+    ''' Both preview controls and the properties window are torn down with this control.
     ''' </summary>
     Private Sub DalteRix_Disposed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
         TVCore.Decompose()
         Me.atscDTV.Dispose()
+        ChanProp.Dispose()
     End Sub
 
     ' Tuning map.
@@ -142,6 +143,7 @@ Public Class DalteRix
 
         ' Pass in self to isolate the form to this control.
         frm.ShowDialog(Me)
+        frm.Dispose()
 
     End Sub
     ''' <summary>
@@ -285,13 +287,13 @@ Public Class DalteRix
     End Sub
 
     ''' <summary>
-    ''' Returns False when no map has been created or loaded, or on any exception. verbose only
-    ''' controls the message boxes, and the exception path shows none.
+    ''' Returns False when no map has been created or loaded, when the file cannot be written,
+    ''' or on any exception. verbose only controls the message boxes, and the exception path
+    ''' shows none.
     ''' </summary>
     Public Function MapSave(ByVal path As String, ByVal verbose As Boolean) As Boolean
         Try
-            If Not persistedMap Is Nothing Then
-                persistedMap.Save(path)
+            If Not persistedMap Is Nothing AndAlso persistedMap.Save(path) Then
                 If verbose Then MessageBox.Show(MSG_MAP_SAVED, MSG_DALTERIX, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Return True
             Else
@@ -326,12 +328,13 @@ Public Class DalteRix
         Dim lvItem As ListViewItem
 
         Try
-            ' The current map is replaced before Load runs. Exceptions return False instead of
-            ' propagating.
-            persistedMap = New MelleRa.Map(raw)
+            ' The file is read into a new map, which replaces the current one only when Load
+            ' succeeds. Exceptions return False instead of propagating.
+            Dim loadedMap As New MelleRa.Map(raw)
 
-            If persistedMap.Load(path) Then
-                ' The list is cleared only after a successful load.
+            If loadedMap.Load(path) Then
+                ' The map and the list are replaced only after a successful load.
+                persistedMap = loadedMap
                 lvPersistedMap.Items.Clear()
 
                 For Each channel In persistedMap.MatchingChannels(Nothing)

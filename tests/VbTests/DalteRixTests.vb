@@ -59,9 +59,15 @@ Public Class DalteRixTests
         Assert.Equal("A (Empty)", Slots().Items(0).Text)
         Assert.All(Slots().Items.Cast(Of ListViewItem)(), Sub(i) Assert.Equal(1, i.ImageIndex))
 
+        ' A failed write is reported as such.
+        Assert.False(map.MapSave(Path.Combine(mapFile, "map.xml")))
+
+        ' A refused file leaves the shown map in place.
         File.WriteAllText(mapFile, "<NotAMap />")
         Assert.False(map.MapLoad(mapFile, False))
         Assert.Equal(52, Slots().Items.Count)
+        Assert.True(map.MapSave(mapFile))
+        Assert.True(New MelleRa.Map(False).Load(mapFile))
     End Sub
 
     <Fact>
