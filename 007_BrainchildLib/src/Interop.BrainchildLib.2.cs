@@ -259,6 +259,7 @@ namespace BrainchildLib
     /// Same GUID as _DBrainchild. With CoClass, "new Brainchild()" in C# creates a BrainchildClass,
     /// so callers can program against the interface alone.
     /// </summary>
+    [ComImport]
     [CoClass(typeof(BrainchildClass))]
     [Guid("8C3375E6-90AE-4ED7-B4BC-870293FB0D39")]
     [ComConversionLoss]
