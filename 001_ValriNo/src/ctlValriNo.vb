@@ -398,17 +398,22 @@ Public Class ctlValriNo
 
                 r.Width = 16
                 r.Height = 16
-                r.X = (pnlMain.Width - (r.Width + IconBuffer))
                 r.Y = IconBuffer
                 ' Smaller panels get a square icon that fills the height less both buffers; height
                 ' 30 with IconBuffer 3 gives 24 by 24 at Y 3.
                 r.Width = pnlMain.Height - IconBuffer * 2
                 r.Height = pnlMain.Height - IconBuffer * 2
+                r.X = (pnlMain.Width - (r.Width + IconBuffer))
                 e.Graphics.DrawIcon(BannerIcon, r)
             End If
 
         End If
 
+        gPen.Dispose()
+        gBrush.Dispose()
+        SBrush.Dispose()
+        SBrushShadow.Dispose()
+        sp.Dispose()
     End Sub
 
     Public Property IconBuffer() As Integer
