@@ -396,8 +396,6 @@ Public Class ctlValriNo
 
             Else
 
-                r.Width = 16
-                r.Height = 16
                 r.Y = IconBuffer
                 ' Smaller panels get a square icon that fills the height less both buffers; height
                 ' 30 with IconBuffer 3 gives 24 by 24 at Y 3.
