@@ -82,14 +82,14 @@ Public Class ctlValriNo
     Private _ImageVerticalAlign As Integer
     Public Property ImageHorizontalAlign() As Integer
         Get
-            Return _ImageHorizontallAlign
+            Return _ImageHorizontalAlign
         End Get
         Set(ByVal value As Integer)
-            _ImageHorizontallAlign = value
+            _ImageHorizontalAlign = value
         End Set
     End Property
 
-    Private _ImageHorizontallAlign As Integer
+    Private _ImageHorizontalAlign As Integer
 
     Public Property SecondaryTextHorizontalAlign() As Integer
         Get
@@ -270,32 +270,32 @@ Public Class ctlValriNo
 
     Private Function GetPointForSecondaryString() As PointF
 
-        Dim RectReturn As PointF
+        Dim PointReturn As PointF
 
         ' Alignment codes are 0 left, 1 centre and 2 right; any other value leaves X at 0.
         Select Case SecondaryTextHorizontalAlign
             Case 0
                 ' The secondary caption sits 4 pixels further in than a left-aligned main caption.
-                RectReturn.X = (EdgeBuffer + 4) 'Left Align'
+                PointReturn.X = (EdgeBuffer + 4) 'Left Align'
             Case 1
                 ' With a panel width of 336 and a text width of 100, X is 168 - 50 = 118.
-                RectReturn.X = CInt((pnlMain.Width / 2) - (GetSecondaryStringDimensions.Width / 2)) 'Center Align'
+                PointReturn.X = CInt((pnlMain.Width / 2) - (GetSecondaryStringDimensions.Width / 2)) 'Center Align'
             Case 2
                 ' With a panel width of 336, a text width of 100 and an EdgeBuffer of 0, X is 236.
-                RectReturn.X = CInt(pnlMain.Width - (GetSecondaryStringDimensions.Width + EdgeBuffer)) 'RightAlign'
+                PointReturn.X = CInt(pnlMain.Width - (GetSecondaryStringDimensions.Width + EdgeBuffer)) 'RightAlign'
         End Select
 
         ' Codes are 0 top, 1 middle and 2 bottom; any other value leaves Y at 0.
         Select Case SecondaryTextVerticalAlign
             Case 0
-                RectReturn.Y = EdgeBuffer 'Top Align'
+                PointReturn.Y = EdgeBuffer 'Top Align'
             Case 1
-                RectReturn.Y = CInt((pnlMain.Height / 2) - (GetSecondaryStringDimensions.Height / 2)) 'Center Align'
+                PointReturn.Y = CInt((pnlMain.Height / 2) - (GetSecondaryStringDimensions.Height / 2)) 'Center Align'
             Case 2
-                RectReturn.Y = CInt(pnlMain.Height - (GetSecondaryStringDimensions.Height + EdgeBuffer)) 'Bottom Align'
+                PointReturn.Y = CInt(pnlMain.Height - (GetSecondaryStringDimensions.Height + EdgeBuffer)) 'Bottom Align'
         End Select
 
-        Return RectReturn
+        Return PointReturn
     End Function
 
     Public Property EdgeBuffer() As Integer
@@ -317,40 +317,38 @@ Public Class ctlValriNo
     End Function
 
     Private Function GetPointForMainString() As PointF
-        Dim RectReturn As PointF
+        Dim PointReturn As PointF
         Select Case MainTextHorizontalAlign
             Case 0
-                RectReturn.X = EdgeBuffer 'Left Align'
+                PointReturn.X = EdgeBuffer 'Left Align'
             Case 1
-                RectReturn.X = CInt((pnlMain.Width / 2) - (GetMainStringDimensions.Width / 2)) 'Center Align'
+                PointReturn.X = CInt((pnlMain.Width / 2) - (GetMainStringDimensions.Width / 2)) 'Center Align'
             Case 2
-                RectReturn.X = CInt(pnlMain.Width - (GetMainStringDimensions.Width + EdgeBuffer)) 'RightAlign'
+                PointReturn.X = CInt(pnlMain.Width - (GetMainStringDimensions.Width + EdgeBuffer)) 'RightAlign'
         End Select
         Select Case MainTextVerticalAlign
             Case 0
-                RectReturn.Y = EdgeBuffer 'Top Align'
+                PointReturn.Y = EdgeBuffer 'Top Align'
             Case 1
-                RectReturn.Y = CInt((pnlMain.Height / 2) - (GetMainStringDimensions.Height / 2)) 'Center Align'
+                PointReturn.Y = CInt((pnlMain.Height / 2) - (GetMainStringDimensions.Height / 2)) 'Center Align'
             Case 2
-                RectReturn.Y = CInt(pnlMain.Height - (GetMainStringDimensions.Height + EdgeBuffer)) 'Bottom Align'
+                PointReturn.Y = CInt(pnlMain.Height - (GetMainStringDimensions.Height + EdgeBuffer)) 'Bottom Align'
 
         End Select
-        Return RectReturn
+        Return PointReturn
     End Function
 
     ''' <summary>
     ''' Returns the given point moved one pixel right and one pixel down.
     ''' </summary>
     Private Function GetDropShadowOffset(ByVal OrigPoint As PointF) As PointF
-        Dim RectReturn As PointF
-        RectReturn = OrigPoint
         OrigPoint.X = OrigPoint.X + 1
         OrigPoint.Y = OrigPoint.Y + 1
         Return OrigPoint
 
     End Function
 
-    Private Sub pnlsecondary_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles pnlMain.Paint
+    Private Sub pnlMain_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles pnlMain.Paint
 
         ' Measuring needs a Graphics, so the paint handler stores its own; the string measuring
         ' helpers only work during or after a paint of pnlMain.
@@ -358,7 +356,6 @@ Public Class ctlValriNo
 
         Dim gRect As New Rectangle(0, 0, Width + 1, Height + 1)
         Dim gBrush As New System.Drawing.Drawing2D.LinearGradientBrush(gRect, GradientColourOne, GradientColourTwo, BlendAngle, True)
-        Dim gPen As New Pen(gBrush)
 
         e.Graphics.FillRectangle(gBrush, 0, 0, pnlMain.Width, pnlMain.Height)
 
@@ -407,7 +404,6 @@ Public Class ctlValriNo
 
         End If
 
-        gPen.Dispose()
         gBrush.Dispose()
         SBrush.Dispose()
         SBrushShadow.Dispose()
