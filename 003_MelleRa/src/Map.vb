@@ -7,7 +7,7 @@ Imports System.Data
 ''' </summary>
 Public Class Map
 
-#Region "Enumerations"
+#Region "Channel"
 
     Public Class Channel
         Public Enum InputDeviceTypes
@@ -346,7 +346,7 @@ Public Class Map
 
 #End Region
 
-#Region "Private Methods"
+#Region "Save and Load"
 
     ''' <summary>
     ''' Deletes any existing file first. If the write then fails, the method returns False, and
@@ -440,9 +440,7 @@ Public Class Map
                         Dim strONID As String = " ONID = {0}"
                         Dim strSID As String = " SID = {0}"
                         Dim strTSID As String = " TSID = {0}"
-                        Dim strTuningSpace As String = " TUNINGSPACE = {0}"
                         Dim strChannelLike As String = " ChannelName LIKE '%{0}%'"
-                        Dim strDeviceType As String = " BANDWIDTH = {0}"
 
                         If .Bandwidth <> -1 Then
                             If strQuery.Length > 0 Then
@@ -527,11 +525,9 @@ Public Class Map
                 ' An invalid filter or an unknown column throws here, and the Catch then
                 ' returns an empty collection.
                 Dim dsMatching() As DataRow = dsMap.Tables(0).Select(strQuery)
-                Dim chnMatching(dsMatching.Length - 1) As Channel
-
                 Dim colMatching As New Collection
 
-                For i As Int32 = 0 To chnMatching.Length - 1
+                For i As Int32 = 0 To dsMatching.Length - 1
                     colMatching.Add(New Channel(dsMatching(i)))
                 Next
                 Return colMatching
@@ -585,7 +581,7 @@ Public Class Map
     Public Function GetChannelInfo(ByVal Name As String) As Channel
         Dim drChannel As DataRow = dsMap.Tables(0).Rows.Find(Name)
         If Not IsNothing(drChannel) Then
-            Return New Channel(dsMap.Tables(0).Rows.Find(Name))
+            Return New Channel(drChannel)
         Else
             Return Nothing
         End If
