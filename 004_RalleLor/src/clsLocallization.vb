@@ -66,9 +66,7 @@ Public Class clsLocallization
                     Dim ms As New System.IO.MemoryStream
                     ms.Write(ba, 0, ba.Length)
                     ' The bitmap reads from ms for as long as it lives, so ms stays open.
-                    Dim bitmp As New Bitmap(ms)
-
-                    Return bitmp
+                    Return New Bitmap(ms)
                 End If
             End If
 
@@ -120,11 +118,11 @@ Public Class clsLocallization
             If Not key Is Nothing AndAlso key.Length > 0 Then
                 ' The control's own text is the resource key; a missing entry returns the key
                 ' unchanged, so untranslated texts stay visible.
-                Dim gris As String = rm.GetString(key)
-                If Not gris Is Nothing Then
+                Dim translated As String = rm.GetString(key)
+                If Not translated Is Nothing Then
                     ' A found value is trimmed, e.g. " Salvar " becomes "Salvar". Running twice
                     ' looks up the translated text as a key and keeps it when absent.
-                    Return gris.Trim
+                    Return translated.Trim
                 Else
                     Return key
                 End If
@@ -257,8 +255,8 @@ Public Class clsLocallization
 
             ' Recurses through every submenu level.
             If Not parent.MenuItems Is Nothing AndAlso parent.MenuItems.Count > 0 Then
-                For Each ham As System.Windows.Forms.MenuItem In parent.MenuItems
-                    LoadTextFromResource(ham)
+                For Each subItem As System.Windows.Forms.MenuItem In parent.MenuItems
+                    LoadTextFromResource(subItem)
                 Next
             End If
         Catch ex As System.Exception
