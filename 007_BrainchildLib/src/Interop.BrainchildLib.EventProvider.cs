@@ -161,7 +161,7 @@ namespace BrainchildLib {
             // If the container has no connection point for this GUID, the call fails with a COM
             // exception. In that case m_ConnectionPoint stays null and the next add tries again.
             this.m_ConnectionPointContainer.FindConnectionPoint(ref tempguid, out tempConnectionPoint);
-            this.m_ConnectionPoint = ((System.Runtime.InteropServices.ComTypes.IConnectionPoint)(tempConnectionPoint));
+            this.m_ConnectionPoint = tempConnectionPoint;
             m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
 
