@@ -113,7 +113,6 @@ Public Class DalteRix
         ' Set Label Texts
         lblChannelNameLabel.Text = L_ChannelName
         lblFilterNamelabel.Text = L_FilterNameLabel
-        lblChannelNameLabel.Text = L_ChannelName
         lblFriendlyNameLabel.Text = L_FriendlyName
         gbChannelDetails.Text = L_ChannelPropertyGroupCaption
         ' empty all "name" labels
@@ -150,7 +149,7 @@ Public Class DalteRix
     ''' Raised by the tuner dialog while it is open modally. Each batch is appended and neither the
     ''' list nor rawMap is cleared here.
     ''' </summary>
-    Private Sub OnChannelArrival(ByVal channelArray() As MelleRa.Map.Channel) Handles frm.EventExportTuneTablbeMap
+    Private Sub OnChannelArrival(ByVal channelArray() As MelleRa.Map.Channel) Handles frm.EventExportTuneTableMap
         Dim infoChan, addedChan As MelleRa.Map.Channel
         Dim lvItem As ListViewItem
 
@@ -224,7 +223,7 @@ Public Class DalteRix
     Public Sub OnEventChannelUpdated() Handles ChanProp.ChannelUpdated
         Dim channel As MelleRa.Map.Channel
         Dim properties As MelleRa.Map.Channel = Nothing
-        Dim lvItem As New ListViewItem
+        Dim lvItem As ListViewItem
 
         ' Nothing is selected until FillUI has run at least once.
         If currentChannel Is Nothing Then Return

@@ -73,7 +73,7 @@ Partial Public Class frmTuner
     ''' Handlers receive one channel from Export, or every convertible channel from Export All,
     ''' possibly none.
     ''' </summary>
-    Public Event EventExportTuneTablbeMap(ByVal channelArray() As MelleRa.Map.Channel)
+    Public Event EventExportTuneTableMap(ByVal channelArray() As MelleRa.Map.Channel)
 
     ''' <summary>
     ''' Puts the dialog back to its pre-capture state. Called from Load and before each capture, so
@@ -104,10 +104,10 @@ Partial Public Class frmTuner
             ' rest of this method through the Catch. A valid index raises
             ' cbTVCardType_SelectedIndexChanged, which writes the same value back.
             Dim regCurrentRead As RegistryKey = Registry.CurrentUser.OpenSubKey(regPath, False)
-            Dim pci As Integer = 0
+            Dim cardType As Integer = 0
             If (regCurrentRead IsNot Nothing) Then
-                pci = CInt(regCurrentRead.GetValue("TvTunerType", 0))
-                cbTVCardType.SelectedIndex = pci
+                cardType = CInt(regCurrentRead.GetValue("TvTunerType", 0))
+                cbTVCardType.SelectedIndex = cardType
                 regCurrentRead.Close()
             End If
 
@@ -590,22 +590,22 @@ Partial Public Class frmTuner
                 If manager.DVBT_GetInterface(clsFilterGraph.DVBT_Interface.IScanningTuner) IsNot Nothing AndAlso _
                     manager.DVBT_GetInterface(clsFilterGraph.DVBT_Interface.IGuideData) IsNot Nothing AndAlso _
                     manager.DVBT_GetInterface(clsFilterGraph.DVBT_Interface.ITuneRequestInfo) IsNot Nothing Then
-                    Dim tunerDefaultIgnore As DirectShowLib.BDA.IScanningTuner
-                    tunerDefaultIgnore = manager.DVBT_GetInterface(clsFilterGraph.DVBT_Interface.IScanningTuner)
+                    Dim scanningTuner As DirectShowLib.BDA.IScanningTuner
+                    scanningTuner = manager.DVBT_GetInterface(clsFilterGraph.DVBT_Interface.IScanningTuner)
                     Dim guide As DirectShowLib.BDA.IGuideData
                     guide = manager.DVBT_GetInterface(clsFilterGraph.DVBT_Interface.IGuideData)
                     Dim tuneInfo As DirectShowLib.BDA.ITuneRequestInfo
                     tuneInfo = manager.DVBT_GetInterface(clsFilterGraph.DVBT_Interface.ITuneRequestInfo)
                     Dim info As clsFilterGraph.InfoDVBT
-                    info = manager.DVBT_ChannelSeek(tunerDefaultIgnore, True)
+                    info = manager.DVBT_ChannelSeek(scanningTuner, True)
 
                     If 0 = info.result Then
                         ' When the first seek fails, Maximum keeps whatever value it had before.
                         panelProgress.Maximum = CType(info.locator, TunerLib.IDVBTLocator).CarrierFrequency()
                     End If
 
-                    manager.DVBT_PutRequest(tunerDefaultIgnore)
-                    panelProgress.Minimum = CType(manager.DVBT_GetRequest(tunerDefaultIgnore).locator, TunerLib.IDVBTLocator).CarrierFrequency()
+                    manager.DVBT_PutRequest(scanningTuner)
+                    panelProgress.Minimum = CType(manager.DVBT_GetRequest(scanningTuner).locator, TunerLib.IDVBTLocator).CarrierFrequency()
 
                     panelProgress.Value = panelProgress.Minimum
                     ' Stopped before the loop. Each program is read with the graph running, and
@@ -617,7 +617,7 @@ Partial Public Class frmTuner
                     ' STATE_STOPPING ends both.
                     While Me.scanDigital = ScanState.STATE_SCANNING
 
-                        info = manager.DVBT_ChannelSeek(tunerDefaultIgnore)
+                        info = manager.DVBT_ChannelSeek(scanningTuner)
                         If 0 <> info.result Then Exit While
 
                         While Me.scanDigital = ScanState.STATE_SCANNING
@@ -627,7 +627,7 @@ Partial Public Class frmTuner
                             System.Threading.Thread.Sleep(4000)
                             System.Windows.Forms.Application.DoEvents()
 
-                            info = manager.DVBT_GetRequest(tunerDefaultIgnore)
+                            info = manager.DVBT_GetRequest(scanningTuner)
                             txtBandWidth.Text = CType(info.locator, TunerLib.IDVBTLocator).Bandwidth
                             txtFrequency.Text = CType(info.locator, TunerLib.IDVBTLocator).CarrierFrequency
                             txtONID.Text = info.ONID
@@ -643,13 +643,13 @@ Partial Public Class frmTuner
                                 System.Windows.Forms.Application.DoEvents()
                             End If
 
-                            info.name = manager.DVBT_GetChannelName(tunerDefaultIgnore, guide)
+                            info.name = manager.DVBT_GetChannelName(scanningTuner, guide)
                             listDigitalChannelTemp.Add(info)
 
                             labelDescription.Text = info.name
                             System.Windows.Forms.Application.DoEvents()
 
-                            info = manager.DVBT_ChannelProgramSeek(tunerDefaultIgnore, tuneInfo)
+                            info = manager.DVBT_ChannelProgramSeek(scanningTuner, tuneInfo)
                             If info.result <> 0 Then Exit While
 
                             manager.GraphRun(False)
@@ -701,7 +701,7 @@ Partial Public Class frmTuner
     ''' A channelCount outside the bar's range makes the Value assignment throw, which is shown as a
     ''' message box for that step.
     ''' </summary>
-    Private Sub ATSCSCanProgressHandler(ByVal channelCount As Integer, ByVal signalName As String) Handles atscDTV.ScanProgress
+    Private Sub ATSCScanProgressHandler(ByVal channelCount As Integer, ByVal signalName As String) Handles atscDTV.ScanProgress
         Try
             Me.panelProgress.Value = channelCount
             Me.labelDescription.Text = signalName
@@ -749,19 +749,19 @@ Partial Public Class frmTuner
             Me.Enabled = False
             If manager.DVBT_GetInterface(clsFilterGraph.DVBT_Interface.IScanningTuner) IsNot Nothing AndAlso _
                 manager.DVBT_GetInterface(clsFilterGraph.DVBT_Interface.IGuideData) IsNot Nothing Then
-                Dim tunerDefaultIgnore As DirectShowLib.BDA.IScanningTuner
-                tunerDefaultIgnore = manager.DVBT_GetInterface(clsFilterGraph.DVBT_Interface.IScanningTuner)
+                Dim scanningTuner As DirectShowLib.BDA.IScanningTuner
+                scanningTuner = manager.DVBT_GetInterface(clsFilterGraph.DVBT_Interface.IScanningTuner)
                 Dim guide As DirectShowLib.BDA.IGuideData
                 guide = manager.DVBT_GetInterface(clsFilterGraph.DVBT_Interface.IGuideData)
                 manager.GraphRun(False)
 
-                manager.DVBT_PutRequest(tunerDefaultIgnore, CType(txtBandWidth.Text, Integer), CType(txtFrequency.Text, Integer), _
+                manager.DVBT_PutRequest(scanningTuner, CType(txtBandWidth.Text, Integer), CType(txtFrequency.Text, Integer), _
                     CType(txtONID.Text, Integer), CType(txtSID.Text, Integer), CType(txtTSID.Text, Integer))
                 manager.GraphRun(True)
                 System.Threading.Thread.Sleep(4000)
                 Dim info As clsFilterGraph.InfoDVBT
-                info = manager.DVBT_GetRequest(tunerDefaultIgnore)
-                info.name = manager.DVBT_GetChannelName(tunerDefaultIgnore, guide)
+                info = manager.DVBT_GetRequest(scanningTuner)
+                info.name = manager.DVBT_GetChannelName(scanningTuner, guide)
                 txtBandWidth.Text = CType(info.locator, TunerLib.IDVBTLocator).Bandwidth
                 txtFrequency.Text = CType(info.locator, TunerLib.IDVBTLocator).CarrierFrequency
                 txtONID.Text = info.ONID
@@ -944,7 +944,7 @@ Partial Public Class frmTuner
                                     "ATSC Tuner", _
                                     "ATSC Tuner", _
                                     0, c.channel.carrier_frequency, c.physicalChannel, c.majorChannel, c.minorChannel)
-                info.DeviceType = MelleRa.Map.Channel.InputDeviceTypes.atscTv
+                info.DeviceType = MelleRa.Map.Channel.InputDeviceTypes.ATSCTV
 
                 Return info
             End If
@@ -999,7 +999,7 @@ Partial Public Class frmTuner
             If listChannel.SelectedItem IsNot Nothing Then
                 Dim obj As MelleRa.Map.Channel = GetChannelItem(listChannel.SelectedItem)
                 If obj IsNot Nothing Then
-                    RaiseEvent EventExportTuneTablbeMap(New MelleRa.Map.Channel() {obj})
+                    RaiseEvent EventExportTuneTableMap(New MelleRa.Map.Channel() {obj})
 
                     listChannel.Items.Remove(listChannel.SelectedItem)
                 End If
@@ -1027,7 +1027,7 @@ Partial Public Class frmTuner
                 Next
 
                 listChannel.Items.Clear()
-                RaiseEvent EventExportTuneTablbeMap(channelArrayList.ToArray(GetType(MelleRa.Map.Channel)))
+                RaiseEvent EventExportTuneTableMap(channelArrayList.ToArray(GetType(MelleRa.Map.Channel)))
 
             Else
                 MessageBox.Show(MSG_NON_EXPORT, MSG_DALTERIX, _
