@@ -238,6 +238,12 @@ Public Class DalteRix
             Case MelleRa.Map.Channel.InputDeviceTypes.DigitalTV
                 properties = New MelleRa.Map.Channel(ChanProp.txtFriendlyName.Text, ChanProp.txtSourceDevice.Text, ChanProp.txtReceiverDevice.Text, CInt(ChanProp.txtBandWidth.Text), CInt(ChanProp.txtFrequency.Text), CInt(ChanProp.txtONID.Text), CInt(ChanProp.txtSID.Text), CInt(ChanProp.txtTSID.Text))
 
+            Case MelleRa.Map.Channel.InputDeviceTypes.ATSCTV
+                ' The window shows an ATSC channel only its name and driver; the rest is kept.
+                properties = currentChannel.Clone()
+                properties.FriendlyName = ChanProp.txtFriendlyName.Text
+                properties.DeviceDriver = ChanProp.textDeviceDriver.Text
+
         End Select
 
         ' True means the edited channel came from rawMap and lvRawMap, false means the persisted

@@ -197,11 +197,22 @@ Public Class DalteRixTests
         Find(Of Button)(properties, "buttonUpdate").PerformClick()
         Assert.Equal("A (Evening News)", Slots().Items(0).Text)
 
+        ' An ATSC channel takes the name from the window and keeps its own tuning.
+        Slots().Items(1).Selected = True
+        Call_(Slots(), "OnDoubleClick", EventArgs.Empty)
+        Find(Of Button)(map, "btnEditProperties").PerformClick()
+        Find(Of TextBox)(properties, "txtFriendlyName").Text = "Digital Thirteen"
+        Find(Of Button)(properties, "buttonUpdate").PerformClick()
+        Assert.Equal("B (Digital Thirteen)", Slots().Items(1).Text)
+
         map.MapSave(mapFile)
         Dim saved As New MelleRa.Map(False)
         saved.Load(mapFile)
         Assert.Equal("Evening News", saved.GetChannelInfo("A").FriendlyName)
         Assert.Equal(9, saved.GetChannelInfo("A").Channel)
+        Assert.Equal("Digital Thirteen", saved.GetChannelInfo("B").FriendlyName)
+        Assert.Equal(MelleRa.Map.Channel.InputDeviceTypes.ATSCTV, saved.GetChannelInfo("B").DeviceType)
+        Assert.Equal(177000, saved.GetChannelInfo("B").Frequency)
         properties.Dispose()
     End Sub
 End Class
